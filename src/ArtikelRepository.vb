@@ -1,0 +1,16 @@
+Imports Microsoft.EntityFrameworkCore
+
+#Region "Repository"
+Public Module ArtikelRepository
+
+    Public Function LadeArtikel(context As IntraSellContext, ArtNr As Integer) As Artikel
+
+        ' Returns Nothing when no article has this ArtNr; Kategorie is loaded in the same
+        ' query.
+        Dim ArtikelSelected As Artikel = (From p In context.Artikeln.Include(Function(k) k.Kategorie) Where p.ArtNr = ArtNr Select p).FirstOrDefault
+
+        Return ArtikelSelected
+    End Function
+
+End Module
+#End Region
