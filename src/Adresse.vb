@@ -1,0 +1,5 @@
+Public Class Adresse
+
+    Public Property Id As Integer
+
+End Class

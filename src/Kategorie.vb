@@ -1,0 +1,5 @@
+Public Class Kategorie
+
+    Public Property Id As Integer
+
+End Class
