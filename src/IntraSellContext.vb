@@ -12,6 +12,8 @@ Public Class IntraSellContext
     Protected Overrides Sub OnModelCreating(modelBuilder As ModelBuilder)
         modelBuilder.Entity(Of Vorgang).HasKey("Nummer", "Typ", "KundNr")
         modelBuilder.Entity(Of VorgangArtikel).HasKey("Id", "Nummer", "Typ", "ArtNr")
+        modelBuilder.Entity(Of VorgangArtikel).HasOne(Function(a) a.Vorgang).WithMany(Function(v) v.Artikeln).HasForeignKey("Nummer", "Typ").HasPrincipalKey("Nummer", "Typ")
+        modelBuilder.Entity(Of VorgangEigenschaft).HasOne(Function(e) e.Vorgang).WithMany(Function(v) v.Eigenschaften).HasForeignKey("VorgangNummer", "VorgangTyp").HasPrincipalKey("Nummer", "Typ")
     End Sub
 
 End Class
