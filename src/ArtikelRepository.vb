@@ -7,9 +7,7 @@ Public Module ArtikelRepository
 
         ' Returns Nothing when no article has this ArtNr; Kategorie is loaded in the same
         ' query.
-        Dim ArtikelSelected As Artikel = (From p In context.Artikeln.Include(Function(k) k.Kategorie) Where p.ArtNr = ArtNr Select p).FirstOrDefault
-
-        Return ArtikelSelected
+        Return (From p In context.Artikeln.Include(Function(k) k.Kategorie) Where p.ArtNr = ArtNr Select p).FirstOrDefault
     End Function
 
 End Module

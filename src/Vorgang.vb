@@ -9,9 +9,7 @@ Public Module VorgangRepository
 
         ' KundNr is also part of the key, so several rows may match Nummer and Typ; without
         ' ordering, which one comes back is not fixed. Nothing if none.
-        Dim VorgangSelected As Vorgang = (From p In context.Vorgaenge.Include(Function(k) k.Kunde).Include(Function(i) i.Artikeln).ThenInclude(Function(va) va.Artikel).ThenInclude(Function(k) k.Kategorie) Where p.Nummer = nummer AndAlso p.Typ.Equals(typ) Select p).FirstOrDefault
-
-        Return VorgangSelected
+        Return (From p In context.Vorgaenge.Include(Function(k) k.Kunde).Include(Function(i) i.Artikeln).ThenInclude(Function(va) va.Artikel).ThenInclude(Function(k) k.Kategorie) Where p.Nummer = nummer AndAlso p.Typ.Equals(typ) Select p).FirstOrDefault
     End Function
 
     ''' <summary>
@@ -20,9 +18,7 @@ Public Module VorgangRepository
     ''' </summary>
     Public Function ListVorgang(context As IntraSellContext) As IQueryable(Of Vorgang)
 
-        Dim VorgangSelected = From p In context.Vorgaenge.Include(Function(i) i.Kunde).Include(Function(i) i.Artikeln).ThenInclude(Function(va) va.Artikel).ThenInclude(Function(k) k.Kategorie) Select p
-
-        Return VorgangSelected
+        Return From p In context.Vorgaenge.Include(Function(i) i.Kunde).Include(Function(i) i.Artikeln).ThenInclude(Function(va) va.Artikel).ThenInclude(Function(k) k.Kategorie) Select p
     End Function
 
 End Module
